@@ -1,0 +1,24 @@
+CREATE TABLE Customers (CustomerID NCHAR(5) PRIMARY KEY, CompanyName NVARCHAR(40), City NVARCHAR(15), Country NVARCHAR(15));
+CREATE TABLE Orders (OrderID INT PRIMARY KEY, CustomerID NCHAR(5), OrderDate DATETIME);
+CREATE TABLE [Order Details] (OrderID INT, ProductID INT, UnitPrice MONEY, Quantity SMALLINT, PRIMARY KEY (OrderID, ProductID));
+
+INSERT INTO Customers VALUES ('PINES', 'Pine Street Market', 'Seattle', 'USA');
+INSERT INTO Customers VALUES ('RHEIN', 'Rheinufer Feinkost', 'Bonn', 'Germany');
+INSERT INTO Customers VALUES ('LAKES', 'Lakeside Grocers', 'Eugene', 'USA');
+
+INSERT INTO Orders VALUES (10001, 'PINES', '2026-01-05 00:00:00');
+INSERT INTO Orders VALUES (10002, 'LAKES', '2026-01-12 00:00:00');
+INSERT INTO Orders VALUES (10003, 'RHEIN', '2026-01-19 00:00:00');
+INSERT INTO Orders VALUES (10004, 'PINES', '2026-02-02 00:00:00');
+INSERT INTO Orders VALUES (10005, 'LAKES', '2026-02-09 00:00:00');
+
+INSERT INTO [Order Details] VALUES (10001, 42, 9.8, 10);
+INSERT INTO [Order Details] VALUES (10001, 11, 14, 12);
+INSERT INTO [Order Details] VALUES (10002, 60, 34, 2);
+INSERT INTO [Order Details] VALUES (10002, 7, 30, 5);
+INSERT INTO [Order Details] VALUES (10003, 11, 14, 4);
+INSERT INTO [Order Details] VALUES (10003, 3, 10, 8);
+INSERT INTO [Order Details] VALUES (10004, 7, 30, 1);
+INSERT INTO [Order Details] VALUES (10004, 3, 10, 20);
+INSERT INTO [Order Details] VALUES (10005, 42, 9.8, 6);
+INSERT INTO [Order Details] VALUES (10005, 11, 14, 3);
