@@ -74,9 +74,9 @@ namespace FillingDataTables
             string sSQL;
             // Only the user name and password vary; the server and database are fixed, so all
             // three loaders read the same source.
-            string sConnection = @"Data Source=(local);Initial Catalog=northwind;"
-                + @"User ID=" + sUserName + @";Password=" 
-                + sPassword + @";";
+            string sConnection = new SqlConnectionStringBuilder(
+                @"Data Source=(local);Initial Catalog=northwind;")
+                { UserID = sUserName, Password = sPassword }.ConnectionString;
     		
             // Creating objects
             SqlConnection conn = new SqlConnection(sConnection);
@@ -166,9 +166,9 @@ namespace FillingDataTables
             string sSQL;
             // The same connection string is built in each loader, so a change of server or
             // database has to be made in all three.
-            string sConnection = @"Data Source=(local);Initial Catalog=northwind;"
-                + @"User ID=" + sUserName + @";Password=" 
-                + sPassword + @";";
+            string sConnection = new SqlConnectionStringBuilder(
+                @"Data Source=(local);Initial Catalog=northwind;")
+                { UserID = sUserName, Password = sPassword }.ConnectionString;
     		
             // Creating objects
             SqlConnection conn = new SqlConnection(sConnection);
@@ -306,9 +306,9 @@ namespace FillingDataTables
             // The Data Source parameter can also be server\instance etc
             //
             string sSQL;
-            string sConnection = @"Data Source=(local);Initial Catalog=northwind;"
-                + @"User ID=" + sUserName + @";Password=" 
-                + sPassword + @";";
+            string sConnection = new SqlConnectionStringBuilder(
+                @"Data Source=(local);Initial Catalog=northwind;")
+                { UserID = sUserName, Password = sPassword }.ConnectionString;
     		
             // Creating objects
             SqlConnection conn = new SqlConnection(sConnection);
@@ -429,7 +429,7 @@ namespace FillingDataTables
             // The original exception is kept as InnerException, so the caller can still reach its
             // type, message and stack trace.
             Exception error = new Exception(sMessage, ex);
-            error.Source = m_sClassName + "." + m_sMethodName;
+            error.Source = sClassName + "." + sMethodName;
 
             // log
             string logFilename;
@@ -440,11 +440,15 @@ namespace FillingDataTables
                 + "Exception.log";
 
             // AppendText creates the file if it is missing and appends otherwise; only sMessage is
-            // written, not the inner exception's details. If the file cannot be opened, that
-            // exception leaves the method instead of the wrapped one.
-            System.IO.TextWriter w = System.IO.File.AppendText(logFilename);
-            w.WriteLine(sMessage);
-            w.Close();
+            // written, not the inner exception's details. If the file cannot be written, the
+            // wrapped exception is still the one thrown.
+            try
+            {
+                System.IO.TextWriter w = System.IO.File.AppendText(logFilename);
+                w.WriteLine(sMessage);
+                w.Close();
+            }
+            catch (Exception) { }
             
             // Thrown after the writer is closed, so the log entry is written before the caller
             // sees the error.

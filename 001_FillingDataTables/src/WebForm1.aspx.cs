@@ -56,6 +56,9 @@ namespace FillingDataTables
                 // method label but keeps no other state between calls.
                 Customer objCustomer = new Customer(); 
                 DataSet dsTemp = null;
+                // The database account comes from appSettings in Web.config.
+                string sUserName = System.Web.Configuration.WebConfigurationManager.AppSettings["DbUserName"];
+                string sPassword = System.Web.Configuration.WebConfigurationManager.AppSettings["DbPassword"];
 
                 System.DateTime dateStart;
                 System.DateTime dateEnd;
@@ -81,7 +84,7 @@ namespace FillingDataTables
                     // Each pass connects again from these credentials; because this loop runs
                     // first, it also absorbs the cost of opening the first pooled connection.
                     dsTemp 
-                        = objCustomer.GetData_UsingSeparateQueriesWithSubqueries("sa", "");
+                        = objCustomer.GetData_UsingSeparateQueriesWithSubqueries(sUserName, sPassword);
                     // Table names must match those passed to Fill in the loader; a missing name
                     // gives null here, and reading DefaultView then throws.
                     grdCustomer1.DataSource = dsTemp.Tables["Customer"].DefaultView;
@@ -109,7 +112,7 @@ namespace FillingDataTables
                     dateStart = System.DateTime.Now;
                     // Only one grid is bound from the flat table, so this span covers one DataBind
                     // against three in the other loops.
-                    dsTemp = objCustomer.GetData_Using1Query("sa", "");
+                    dsTemp = objCustomer.GetData_Using1Query(sUserName, sPassword);
                     grdCustomer2.DataSource 
                         = dsTemp.Tables["CustomerOrderOrderDetail"].DefaultView;
                     grdCustomer2.DataBind();
@@ -128,7 +131,7 @@ namespace FillingDataTables
                 for (i = 0; i < iLimit; i++)
                 {
                     dateStart = System.DateTime.Now;
-                    dsTemp = objCustomer.GetData_UsingSeparateQueriesUsingJoins("sa", "");
+                    dsTemp = objCustomer.GetData_UsingSeparateQueriesUsingJoins(sUserName, sPassword);
                     // Same bindings as the first loop, but to the third grid set; each table is
                     // bound on its own, and the relations in the DataSet are not used by these
                     // grids.

@@ -30,6 +30,8 @@ public class CustomerTests
             "LAKES Eugene 10002 7 5", "LAKES Eugene 10002 60 2", "LAKES Eugene 10005 11 3", "LAKES Eugene 10005 42 6",
             "PINES Seattle 10001 11 12", "PINES Seattle 10001 42 10", "PINES Seattle 10004 3 20", "PINES Seattle 10004 7 1" },
             Rows(flat, "CustomerID", "City", "OrderID", "ProductID", "Quantity"));
+        // A separator in the password stays part of the password.
+        Assert.Equal(8, new Customer().GetData_Using1Query("sa", "pa;ss").Tables["CustomerOrderOrderDetail"].Rows.Count);
     }
 
     [Fact]
@@ -68,9 +70,15 @@ public class CustomerTests
             Assert.StartsWith("Error occurred at ", error.Message);
             Assert.EndsWith(" from user bob\n\ncustom description goes here", error.Message);
             Assert.IsType<FileNotFoundException>(error.InnerException);
-            Assert.Equal("[Customer].[public void LogAndThrow()]", error.Source);
+            Assert.Equal("[Customer].[public DataSet GetData_UsingSeparateQueriesUsingJoins(string sUserName, string sPassword)]", error.Source);
             string log = Path.Combine(folder, "c:\\" + DateTime.Now.ToString("MM-dd-yyyy-") + "Exception.log");
             Assert.Equal(error.Message + Environment.NewLine, File.ReadAllText(log));
+
+            // A log that can't be written still leaves the wrapped error to the caller.
+            File.Delete(log);
+            Directory.CreateDirectory(log);
+            error = Assert.Throws<Exception>(() => new Customer().GetData_Using1Query("bob", "secret"));
+            Assert.IsType<FileNotFoundException>(error.InnerException);
         }
         finally
         {
