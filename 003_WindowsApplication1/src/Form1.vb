@@ -24,11 +24,13 @@ Public Class Form1
         testPath = New System.Drawing.Drawing2D.GraphicsPath
         wid = Me.ClientSize.Width
         hit = Me.ClientSize.Height
-        ' The start point is shifted by the window's screen position, so moving the form changes
-        ' the shape; e.g. a 576x342 client area at Left 100, Top 50 gives a line from (476,292) to
-        ' (576,342).
-        testPath.AddLine(New System.Drawing.Point(wid - (Me.Left), hit - (Me.Top)), New System.Drawing.Point(wid, hit))
+        ' An ellipse filling the client area, e.g. 576 wide and 342 high; the window keeps only
+        ' what lies inside it.
+        testPath.AddEllipse(0, 0, wid, hit)
+        Dim oldRegion As System.Drawing.Region = Me.Region
         Me.Region = New System.Drawing.Region(testPath)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        testPath.Dispose()
 
     End Sub
 

@@ -53,6 +53,8 @@ Public Class frmOne
         ' drawn over an older thicker one. The line is drawn outside a Paint handler, so the next
         ' repaint, such as after a resize, wipes it.
         Me_g.DrawLine(MyPen, x1, y1, x2, y2)
+        Me_g.Dispose()
+        MyPen.Dispose()
 
     End Sub
 

@@ -27,6 +27,8 @@ Public Class FormTests
         Assert.Null(main.Region)
         Click(main, "cmdNonRec1")
         Assert.NotNull(main.Region)
+        ' The shape has an area: the middle of the form stays inside it.
+        Assert.True(main.Region.IsVisible(main.ClientSize.Width \ 2, main.ClientSize.Height \ 2))
         main.Close()
     End Sub
 
