@@ -160,6 +160,8 @@ Partial Public Class MyLine
                     ' requires.
                     OurPen = New Pen(Brush:=ourBrush, Width:=CSng(privateWeightPixels))
                     e.Graphics.DrawLine(OurPen, privateStart.X, privateStart.Y, privateEnd.X, privateEnd.Y)
+                    OurPen.Dispose()
+                    ourBrush.Dispose()
                     LogIt("Paint - weight pixels = " & privateWeightPixels.ToString & " Size " & Me.Size.ToString)
                 Case LineStyles.Hatched
                     Dim ourBrush As HatchBrush
@@ -169,6 +171,8 @@ Partial Public Class MyLine
                     Dim OurPen As Pen
                     OurPen = New Pen(Brush:=ourBrush, Width:=CSng(privateWeightPixels))
                     e.Graphics.DrawLine(OurPen, privateStart.X, privateStart.Y, privateEnd.X, privateEnd.Y)
+                    OurPen.Dispose()
+                    ourBrush.Dispose()
                 ' TiledImage draws nothing, so the control stays empty.
                 Case LineStyles.TiledImage
             End Select

@@ -28,6 +28,7 @@ class Examples
 
     fs = new FileStream("ht.xml", FileMode.Open);
     ds = (DictionarySerializer) s.Deserialize(fs);
+    fs.Close();
     System.Console.WriteLine("Deserialized " + ds.dictionary.Count + " items");
   }
 }
