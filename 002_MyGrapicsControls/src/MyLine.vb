@@ -156,9 +156,8 @@ Partial Public Class MyLine
                     Dim ourBrush As Brush
                     ourBrush = New SolidBrush(privateColor)
                     Dim OurPen As Pen
-                    ' The pen width is the thickness in pixels, converted to Single as Pen
-                    ' requires.
-                    OurPen = New Pen(Brush:=ourBrush, Width:=CSng(privateWeightPixels))
+                    ' The pen width is the thickness in pixels.
+                    OurPen = New Pen(Brush:=ourBrush, Width:=privateWeightPixels)
                     e.Graphics.DrawLine(OurPen, privateStart.X, privateStart.Y, privateEnd.X, privateEnd.Y)
                     OurPen.Dispose()
                     ourBrush.Dispose()
@@ -169,7 +168,7 @@ Partial Public Class MyLine
                     ' colour, so the colour shows only on the pattern's strokes.
                     ourBrush = New HatchBrush(HatchStyle.DiagonalCross, privateColor)
                     Dim OurPen As Pen
-                    OurPen = New Pen(Brush:=ourBrush, Width:=CSng(privateWeightPixels))
+                    OurPen = New Pen(Brush:=ourBrush, Width:=privateWeightPixels)
                     e.Graphics.DrawLine(OurPen, privateStart.X, privateStart.Y, privateEnd.X, privateEnd.Y)
                     OurPen.Dispose()
                     ourBrush.Dispose()

@@ -15,7 +15,7 @@ Public Class frmTwo
     ''' </summary>
     Private Sub frmTwo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Initialize values and settings.
-        numEnd.Value = CDec(MyLine1.LineWidth)
+        numEnd.Value = MyLine1.LineWidth
         lblLineColor.Text = MyLine1.LineColor.ToString
 
         ' With the designer's XLarge weight, rdoWeightXLarge becomes checked and the radio-button
