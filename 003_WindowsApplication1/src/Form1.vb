@@ -19,14 +19,10 @@ Public Class Form1
 
     Private Sub cmdNonRec1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNonRec1.Click
         Dim testPath As System.Drawing.Drawing2D.GraphicsPath
-        Dim wid As Integer
-        Dim hit As Integer
         testPath = New System.Drawing.Drawing2D.GraphicsPath
-        wid = Me.ClientSize.Width
-        hit = Me.ClientSize.Height
         ' An ellipse filling the client area, e.g. 576 wide and 342 high; the window keeps only
         ' what lies inside it.
-        testPath.AddEllipse(0, 0, wid, hit)
+        testPath.AddEllipse(0, 0, Me.ClientSize.Width, Me.ClientSize.Height)
         Dim oldRegion As System.Drawing.Region = Me.Region
         Me.Region = New System.Drawing.Region(testPath)
         If oldRegion IsNot Nothing Then oldRegion.Dispose()
